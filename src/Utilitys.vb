@@ -35,8 +35,6 @@ Module Utilitys
     Public ScaleMass As String 'Mass from load on scale
     Public LoadOnWb As Boolean 'One (true) load on WB one (false) has not
     Public TagInfo As String 'Info send to CPU flasg that the tag has been read etc
-    Private Declare Function GetPrivateProfileString Lib "kernel32" Alias "GetPrivateProfileStringA" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpDefault As String, ByVal lpReturnedString As String, ByVal nSize As Int32, ByVal lpFileName As String) As Int32
-    Private Declare Function WritePrivateProfileString Lib "kernel32" Alias "WritePrivateProfileStringA" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpString As String, ByVal lpFileName As String) As Int32
     Public Sub WriteINI(ByRef wiSection As String, ByRef wiKey As String, ByRef wiValue As String, ByRef wiFile As String)
         ' The file is always resolved in the application directory, so wiFile is a file name, not
         ' a path.
