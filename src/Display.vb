@@ -59,6 +59,10 @@ Friend Class Display
     End Sub
 
     Public Sub GetMass(ByRef mass As Single, ByRef motion As Object, ByRef negative As Object, ByRef OverRange As Boolean)
+        mass = SclMassa5
+        motion = Me.Motion
+        negative = Me.Negative
+        OverRange = Me.OverRange
     End Sub
 
 	Private Sub ScalePort_OnComm(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ScalePort.OnComm

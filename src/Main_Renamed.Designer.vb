@@ -926,6 +926,7 @@ Partial Class Main_Renamed
         Me.DisplayPort.Location = New System.Drawing.Point(870, 391)
         Me.DisplayPort.Name = "DisplayPort"
         Me.DisplayPort.OcxState = CType(resources.GetObject("DisplayPort.OcxState"), System.Windows.Forms.AxHost.State)
+        Me.DisplayPort.CommPort = 8
         Me.DisplayPort.Size = New System.Drawing.Size(38, 38)
         Me.DisplayPort.TabIndex = 106
         '

@@ -19,8 +19,40 @@ Friend Class RfId
     ' used to start timer in main
     Public count As Short
 
+    ''' <summary>
+    ''' Connects to the RFID reader's serial server over TCP and reads it on a background thread.
+    ''' </summary>
     Public Sub ConnectLan(ByRef Port As Short, ByRef IpAddress As String)
+        Dim address As String = IpAddress
+        Dim lanPort As Integer = Port
+        Dim reader As New System.Threading.Thread(Sub() ReadLan(address, lanPort))
+        reader.IsBackground = True
+        reader.Start()
+    End Sub
 
+    ''' <summary>
+    ''' Each tag, ended by a carriage return, goes to TagData, Tagok and TagInfo. A failed connection
+    ''' puts its message into TagInfo.
+    ''' </summary>
+    Private Sub ReadLan(ByVal address As String, ByVal lanPort As Integer)
+        Try
+            Dim stream As System.Net.Sockets.NetworkStream = New System.Net.Sockets.TcpClient(address, lanPort).GetStream()
+            strBuffer = ""
+            Do
+                Dim b As Integer = stream.ReadByte()
+                If b < 0 Then Exit Do
+                If b = Cr Then
+                    TagData = strBuffer
+                    Tagok = True
+                    TagInfo = "Tag : " & strBuffer
+                    strBuffer = ""
+                Else
+                    strBuffer = strBuffer & Chr(b)
+                End If
+            Loop
+        Catch ex As Exception
+            TagInfo = "RfId : " & ex.Message
+        End Try
     End Sub
 
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick

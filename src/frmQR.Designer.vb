@@ -78,6 +78,8 @@ Partial Class frmQR
         Me.QR2ComPort.Location = New System.Drawing.Point(4, 0)
         Me.QR2ComPort.Name = "QR2ComPort"
         Me.QR2ComPort.OcxState = CType(resources.GetObject("QR2ComPort.OcxState"), System.Windows.Forms.AxHost.State)
+        Me.QR2ComPort.CommPort = 14
+        Me.QR2ComPort.InputLen = 1
         Me.QR2ComPort.Size = New System.Drawing.Size(38, 38)
         Me.QR2ComPort.TabIndex = 3
         '
