@@ -491,6 +491,7 @@ Friend Class Main_Renamed
         End If
 
         RReason = msg
+        WriteEof()
     End Sub
 
     Private Sub Tmr1_Tick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Tmr1.Tick

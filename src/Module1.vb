@@ -4,7 +4,7 @@ Imports System.Data.sqlClient
 Imports System.IO 'To get access to file operations
 Module Module1
 
-    Dim ConString As String = "Data Source=dbhost.example\SQLEXPRESS;Initial Catalog=AutoRennetra;Integrated Security=True"
+    Dim ConString As String = ReadINI("Sql", "ConString", "Trek.ini", "Data Source=dbhost.example\SQLEXPRESS;Initial Catalog=AutoRennetra;Integrated Security=True")
     ''' <summary>
     ''' One connection and one command are shared by every call, so WriteEof opens and closes the
     ''' connection each time.
@@ -30,7 +30,7 @@ Module Module1
             SqlCmd.Parameters.AddWithValue("@Date1", Utilitys.Ddate1)
             SqlCmd.Parameters.AddWithValue("@Date2", Utilitys.Ddate2)
             SqlCmd.Parameters.AddWithValue("@mass1", Utilitys.Mmass1)
-            SqlCmd.Parameters.AddWithValue("@mass2", Utilitys.Mmass2)
+            SqlCmd.Parameters.AddWithValue("@mass2", Utilitys.Mmass2 & "") ' never set, so forced to "" as above
             SqlCmd.Parameters.AddWithValue("@Dir", Utilitys.DDir)
             SqlCmd.Parameters.AddWithValue("@Reason", Utilitys.RReason)
             SqlCmd.ExecuteNonQuery()
