@@ -150,7 +150,7 @@ Friend Class Display
                 Stat4 = Mid(strBuffer, 22, 1)
                 Stat5 = Mid(strBuffer, 29, 1)
 
-                For i = 2 To 36
+                For i = 2 To Len(strBuffer)
                     Mid(strBuffer, i, 1) = Mid(strBuffer, i, 1)
                 Next i
 

@@ -1013,7 +1013,7 @@ Friend Class Main_Renamed
     End Sub
 
     Private Sub tmrScaleStatus_Tick(sender As Object, e As EventArgs) Handles tmrScaleStatus.Tick
-        If TruckRegNo <> "" And Mass5 < LoadedValue2 And txtTruck.Text <> "" Then
+        If TruckRegNo <> "" And SclMassa5 < LoadedValue2 And txtTruck.Text <> "" Then
             clearCount += 1
         End If
         If clearCount = clearWait Then
