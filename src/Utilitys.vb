@@ -89,7 +89,7 @@ Module Utilitys
                 st = RSet(CType(s, String), Len(st))
             Else
                 If IsNumeric(s) Then
-                    st = RSet(Format(s, LorRorFormat), Len(st))     ' used for 000.00 format types from sql etc with no decimal point
+                    st = RSet(Format(CDbl(s), LorRorFormat), Len(st))     ' used for 000.00 format types from sql etc with no decimal point
                 Else
                     st = RSet(Format(0, LorRorFormat), Len(st))     ' used for 000.00 format types from sql etc with no decimal point
                 End If
