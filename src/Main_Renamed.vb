@@ -162,6 +162,8 @@ Friend Class Main_Renamed
                 End If
             Loop
 
+        Catch ex As System.Threading.ThreadAbortException
+            ' Mono aborts this background thread when the program exits: no box then.
         Catch ex As Exception
             MsgBox(ex.ToString)
         End Try
@@ -745,7 +747,7 @@ Friend Class Main_Renamed
         clearWait = CShort(ReadINI("ClearWait", "Time", "Trek.ini", "0"))
         Moxa = ReadINI("Moxa", "Ip", "Trek.ini", "192.168.0.1")
         sleep = CInt(ReadINI("Delay", "Delay", "Trek.ini", 2000))
-        LoadOnWb = CStr(ReadINI("TrekLoad", "LoadOnWeighbridge", "Trek.Ini", "N0")) = "Yes"
+        LoadOnWb = CStr(ReadINI("TrekLoad", "LoadOnWeighbridge", "Trek.ini", "N0")) = "Yes"
 
         SoftQRIn = CStr(ReadINI("SoftQRIn", "SoftwareQRIn", "Trek.ini", "Yes")) = "Yes"
         logXTime = CStr(ReadINI("XTimeLog", "Log", "Trek.ini", "Yes")) = "Yes"
