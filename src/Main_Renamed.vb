@@ -607,7 +607,13 @@ Friend Class Main_Renamed
             MessageBox.Show(d.ToString)
             System.Diagnostics.Process.GetCurrentProcess.Kill()
         End Try
+        StartUp()
+    End Sub
 
+    ''' <summary>
+    ''' The start-up that follows the trial check in Main_Load.
+    ''' </summary>
+    Private Sub StartUp()
         ClearTrekQ()
         trd = New System.Threading.Thread(AddressOf Me.ReadTrekQ)
         trd.IsBackground = True
