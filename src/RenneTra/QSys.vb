@@ -17,8 +17,8 @@ Namespace Global.RenneTra
             Public Property MsgElementBelogsTO As String
         End Class
 
-        ''' <summary>Sends vTransactionMsg to the queue under the label.</summary>
-        Public Shared Sub SendMessage(ByVal label As String, ByVal queuePath As String, ByVal body As String)
+        ''' <summary>Sends vTransactionMsg to the queue under the label; the third argument is not used.</summary>
+        Public Shared Sub SendMessage(ByVal label As String, ByVal queuePath As String, ByVal unused As String)
             Call New MessageQueue(queuePath).Send(New Message With {.Body = vTransactionMsg, .Label = label})
         End Sub
 
