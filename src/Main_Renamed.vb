@@ -376,6 +376,7 @@ Friend Class Main_Renamed
                 txtMass.Text = ConStr(ScaleMass, 6, "###000")
                 Ax123()
                 QlabelXtime = Split(x, ";")
+                x = "" ' acted on once; tmrQ peeks the next reply
                 TxtTest.Text = QlabelXtime(0)
 
                 DirFromMes = QlabelXtime(1)
