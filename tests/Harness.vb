@@ -48,18 +48,22 @@ Friend Module Harness
     End Sub
 
     Private Sub Run(ByVal body As Action)
+        Static stuck As Boolean
+        If stuck Then Throw New TimeoutException("The UI thread is stuck in an earlier test.")
         Dim failure As ExceptionDispatchInfo = Nothing
-        Using done As New ManualResetEventSlim()
-            jobs.Add(Sub()
-                         Try
-                             body()
-                         Catch ex As Exception
-                             failure = ExceptionDispatchInfo.Capture(ex)
-                         End Try
-                         done.Set()
-                     End Sub)
-            done.Wait()
-        End Using
+        Dim done As New ManualResetEventSlim()
+        jobs.Add(Sub()
+                     Try
+                         body()
+                     Catch ex As Exception
+                         failure = ExceptionDispatchInfo.Capture(ex)
+                     End Try
+                     done.Set()
+                 End Sub)
+        If Not done.Wait(TimeSpan.FromMinutes(2)) Then
+            stuck = True
+            Throw New TimeoutException("The UI thread did not finish the test in two minutes.")
+        End If
         If failure IsNot Nothing Then failure.Throw()
     End Sub
 
