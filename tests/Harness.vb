@@ -85,7 +85,6 @@ Friend Module Harness
                                              Thread.Sleep(200)
                                          Loop
                                      Catch ex As IOException
-                                         Console.WriteLine("DEBUG stream: " & ex.ToString())
                                          ' The pty pair is gone at the end of the run.
                                      End Try
                                  End Sub)
@@ -111,6 +110,7 @@ Friend Module Harness
         Dim regional As Globalization.CultureInfo = CType(Thread.CurrentThread.CurrentCulture.Clone(), Globalization.CultureInfo)
         regional.DateTimeFormat.LongTimePattern = "HH:mm:ss"
         Thread.CurrentThread.CurrentCulture = regional
+        ' Showing the window would raise Load, whose trial check ends the program here: the tests begin behind it.
         Dim main As Main_Renamed = My.Forms.Main_Renamed
         RemoveHandler main.Load, CType([Delegate].CreateDelegate(GetType(EventHandler), main, "Main_Load"), EventHandler)
         Dim answerer As New System.Windows.Forms.Timer With {.Interval = 100, .Enabled = True}
