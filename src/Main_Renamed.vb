@@ -89,7 +89,7 @@ Friend Class Main_Renamed
             Cmsg = "OUT"
         End If
         Dim XtimeMsg As String = ScaleOk & ";" & Cmsg & ";" & TruckRegNo2 & ";" & SemiRegNo2 & ";" _
-                                 & TrailerRegNo2 & ";" & TicketNo & ";" & QlabelXtime(4) & ";"
+                                 & TrailerRegNo2 & ";" & TicketNo & ";" & If(QlabelXtime.Length > 4, QlabelXtime(4), "") & ";"
 
         SendTextMessage(XtimeL, XtimeMsg, XtimeQ)
         txtError0.Text &= Date.Now.ToString & " " & ErrMsg & vbCrLf
@@ -379,7 +379,7 @@ Friend Class Main_Renamed
                 x = "" ' acted on once; tmrQ peeks the next reply
                 TxtTest.Text = QlabelXtime(0)
 
-                DirFromMes = QlabelXtime(1)
+                DirFromMes = If(QlabelXtime.Length > 1, QlabelXtime(1), "")
                 If QlabelXtime.GetUpperBound(0) >= 2 Then
                     If QlabelXtime(2).Contains("Ticket") Then
                         TicketNo = QlabelXtime(2)

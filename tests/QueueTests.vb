@@ -85,6 +85,21 @@ Public Class QueueTests
     End Sub
 
     <Fact>
+    Public Sub RepliesWithFewerThanFiveFieldsAreActedOn()
+        OnUi(Sub()
+                 Dim sent = Function() Messages(MesOut, GetType(ABTransaction))
+                 Idle()
+                 Arrive("SHORT1", "IN", "QR-3")
+                 Assert.True(Pump(Function() sent().Length = 1))
+                 MesReply("Resend_Transaction", "SHORT1")
+                 Assert.True(Pump(Function() sent().Length = 2))
+                 MesReply("YES;Weigh_In;Ticket3", "SHORT1")
+                 Assert.True(Pump(Function() Messages(XTimeOut, GetType(String)).Length = 1))
+                 Assert.Equal("YES;IN;SHORT1;;;Ticket3;;", Messages(XTimeOut, GetType(String))(0).Body)
+             End Sub)
+    End Sub
+
+    <Fact>
     Public Sub YesReplyIsRecordedInEof()
         OnUi(Sub()
                  Idle()
