@@ -69,9 +69,8 @@ Friend Class RfId
                 ' start both qr readers
                 count = 2
             ElseIf frmPLC.TruckInPos And Display.ScaleLoaded And Main_Renamed.ok1 And Not TruckRegNo = "" _
-                        And Not HashTotal = "" Or Main_Renamed.NoQrFound And count = 2 Then
-                ' And binds tighter than Or. The stop branch runs when the truck conditions hold
-                ' with HashTotal set (at any count), or when NoQrFound is set and count = 2.
+                        And (Not HashTotal = "" Or Main_Renamed.NoQrFound) And count = 2 Then
+                ' Stop runs once, after the start, when a code is read or no QR is set.
                 frmQR.ComPort.Output = Chr(&H3).ToString
                 ' stop qr reader 1
                 frmQR.QR2ComPort.Output = Chr(&H3).ToString
