@@ -1025,7 +1025,7 @@ Friend Class Main_Renamed
         If TruckRegNo <> "" And SclMassa5 < LoadedValue2 And txtTruck.Text <> "" Then
             clearCount += 1
         End If
-        If clearCount = clearWait Then
+        If clearCount > 0 And clearCount >= clearWait Then
             ClearInfo2()
             TruckRegNo2 = ""
             SemiRegNo2 = ""
