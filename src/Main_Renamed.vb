@@ -91,7 +91,7 @@ Friend Class Main_Renamed
         Dim XtimeMsg As String = ScaleOk & ";" & Cmsg & ";" & TruckRegNo2 & ";" & SemiRegNo2 & ";" _
                                  & TrailerRegNo2 & ";" & TicketNo & ";" & If(QlabelXtime.Length > 4, QlabelXtime(4), "") & ";"
 
-        SendTextMessage(XtimeL, XtimeMsg, XtimeQ)
+        ErrMsg = SendTextMessage(XtimeL, XtimeMsg, XtimeQ)
         txtError0.Text &= Date.Now.ToString & " " & ErrMsg & vbCrLf
     End Sub
 
