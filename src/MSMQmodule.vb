@@ -169,6 +169,8 @@ Labela:
             End If
         Catch ex As Exception
             Return Err.Description & "->  in MSMQ_Peek_1stMSG_in_Q under classMSMQ"
+        Finally
+            vQueue.Dispose()
         End Try
     End Function
 
@@ -183,6 +185,7 @@ Labela:
             vMessage.Body = vText
             vMessage.Label = Label
             vQueue.Send(vMessage)
+            vQueue.Dispose()
             Return "Message Send"
         Catch ex As ArgumentException
             Return ex.Message

@@ -144,6 +144,7 @@ Friend Class Main_Renamed
 
                 Dim MyMsg As System.Messaging.Message = MyQ.Receive()
                 strBodyvariable = CStr(MyMsg.Body)
+                MyQ.Dispose()
                 If strBodyvariable <> "" Then
                     QNameSplit = Split(strBodyvariable, ";")
                     If QNameSplit(0) <> "" Then

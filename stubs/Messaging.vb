@@ -12,6 +12,7 @@ Imports System.Xml.Serialization
 Namespace System.Messaging
 
     Public Class MessageQueue
+        Inherits ComponentModel.Component ' as the real one: Dispose, with nothing to release here
         Private ReadOnly folder As String
         Private Shared sequence As Integer
 
