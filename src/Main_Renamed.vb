@@ -147,19 +147,22 @@ Friend Class Main_Renamed
                 MyQ.Dispose()
                 If strBodyvariable <> "" Then
                     QNameSplit = Split(strBodyvariable, ";")
-                    If QNameSplit(0) <> "" Then
-                        TempDir = QNameSplit(1)
-                        If TruckRegNo = "" Then
-                            TruckRegNo = QNameSplit(0)
-                            QNameSplit(0) = ""
-                        ElseIf TruckRegNo <> "" And SemiRegNo = "" Then
-                            SemiRegNo = QNameSplit(0)
-                            QNameSplit(0) = ""
-                        ElseIf TruckRegNo <> "" And SemiRegNo <> "" And TrailerRegNo = "" Then
-                            TrailerRegNo = QNameSplit(0)
-                            QNameSplit(0) = ""
-                        End If
-                    End If
+                    ' On the UI thread, whose timers read and clear the registrations.
+                    Me.Invoke(Sub()
+                                  If QNameSplit(0) <> "" Then
+                                      TempDir = QNameSplit(1)
+                                      If TruckRegNo = "" Then
+                                          TruckRegNo = QNameSplit(0)
+                                          QNameSplit(0) = ""
+                                      ElseIf TruckRegNo <> "" And SemiRegNo = "" Then
+                                          SemiRegNo = QNameSplit(0)
+                                          QNameSplit(0) = ""
+                                      ElseIf TruckRegNo <> "" And SemiRegNo <> "" And TrailerRegNo = "" Then
+                                          TrailerRegNo = QNameSplit(0)
+                                          QNameSplit(0) = ""
+                                      End If
+                                  End If
+                              End Sub)
                 End If
             Loop
 
