@@ -19,12 +19,16 @@ Namespace Global.RenneTra
 
         ''' <summary>Sends vTransactionMsg to the queue under the label; the third argument is not used.</summary>
         Public Shared Sub SendMessage(ByVal label As String, ByVal queuePath As String, ByVal unused As String)
-            Call New MessageQueue(queuePath).Send(New Message With {.Body = vTransactionMsg, .Label = label})
+            Using queue As New MessageQueue(queuePath)
+                queue.Send(New Message With {.Body = vTransactionMsg, .Label = label})
+            End Using
         End Sub
 
         ''' <summary>Removes the first message of the queue.</summary>
         Public Shared Sub ReceiveMessage(ByVal queuePath As String, ByVal label As String)
-            Call New MessageQueue(queuePath).Receive()
+            Using queue As New MessageQueue(queuePath)
+                queue.Receive()
+            End Using
         End Sub
 
         Public Shared Sub PeekFirstMessage(ByVal label As String, ByVal queuePath As String)
