@@ -18,8 +18,8 @@ Friend Class Main_Renamed
     Dim count As Short = 0
     Dim sleep As Integer
     Dim Transactions As Integer = 0
-    Dim XTimeQQ As String
-    Dim XTimeLL As String
+    Dim XTime2Q As String
+    Dim XTime2L As String
     Dim Pingreq As Boolean
     Public QlabelXtime() As String
     Dim TicketNo As String
@@ -27,7 +27,7 @@ Friend Class Main_Renamed
     Dim clearCount As Short
     Dim clearWait As Short
     Dim LoadedValue2 As Short
-    Dim xxxl As String
+    Dim MesLabel As String
     Dim Qname As String
     Dim Qlabel As String
     Dim Qmsg As String
@@ -36,7 +36,7 @@ Friend Class Main_Renamed
     Public NoQrFound As Boolean = False
     Dim TransactionNr As Integer
     Dim OneLine As Boolean
-    Dim x As String
+    Dim MesReply As String
     Dim DisplayPos As Short
     Dim MiniAppVis As Boolean
     Dim OldTag1 As String
@@ -49,7 +49,7 @@ Friend Class Main_Renamed
     Dim ResendNo As Integer
     Dim OverRange As Boolean
     Dim DoNext As Boolean
-    Dim NewVisble As Boolean
+    Dim AppHidden As Boolean
     Dim keepInvisible As Boolean
     Dim logXTime As Boolean
     Dim trd As System.Threading.Thread
@@ -96,13 +96,12 @@ Friend Class Main_Renamed
     End Sub
 
     Private Sub SendMES(ByRef msg1 As String)
-        Dim Lbl As String = "From Trek"
         ErrMsg = SendQmessage(MesOutQ, msg1)
         txtError0.Text &= Date.Now.ToString & " " & ErrMsg & vbCrLf
 
     End Sub
 
-    Private Sub ReadMESmsg(ByVal msg As String, ByVal XXXl As String)
+    Private Sub ReadMESmsg(ByVal msg As String, ByVal msgLabel As String)
 
         ErrMsg = ReadMes(MesInQ, MesInL)
         txtError0.Text &= Date.Now.ToString & " " & ErrMsg & vbCrLf
@@ -323,7 +322,7 @@ Friend Class Main_Renamed
 
             TxtTest.Text = "1.1.1"
 
-            If NewVisble = True Then
+            If AppHidden = True Then
                 keepInvisible = True
                 Me.Visible = False
             Else
@@ -375,12 +374,12 @@ Friend Class Main_Renamed
             TxtTest.Text = "1.1.3"
             Dim SendIt As Boolean
             Dim Cmsg As String
-            If x <> "" Then
+            If MesReply <> "" Then
                 SendIt = False
                 txtMass.Text = ConStr(ScaleMass, 6, "###000")
-                Ax123()
-                QlabelXtime = Split(x, ";")
-                x = "" ' acted on once; tmrQ peeks the next reply
+                ReceiveMesReply()
+                QlabelXtime = Split(MesReply, ";")
+                MesReply = "" ' acted on once; tmrQ peeks the next reply
                 TxtTest.Text = QlabelXtime(0)
 
                 DirFromMes = If(QlabelXtime.Length > 1, QlabelXtime(1), "")
@@ -725,10 +724,10 @@ Friend Class Main_Renamed
         ErrMsg = CreateQ(XtimeQ, XtimeL)
         txtError0.Text = ErrMsg & " " & XtimeQ & vbCrLf
 
-        XTimeQQ = ReadINI("XTime2", "Queue", "Trek.ini", ".\XTime2Trekscale")
-        XTimeLL = ReadINI("XTime2", "Label", "Trek.ini", "Help")
-        ErrMsg = CreateQ(XTimeQQ, XTimeLL)
-        txtError0.Text &= ErrMsg & " " & XTimeQQ & vbCrLf
+        XTime2Q = ReadINI("XTime2", "Queue", "Trek.ini", ".\XTime2Trekscale")
+        XTime2L = ReadINI("XTime2", "Label", "Trek.ini", "Help")
+        ErrMsg = CreateQ(XTime2Q, XTime2L)
+        txtError0.Text &= ErrMsg & " " & XTime2Q & vbCrLf
 
         MesInQ = ReadINI("MesIn", "Queue", "Trek.ini", ".\TrekscaleFromMes")
         MesInL = ReadINI("MesIn", "Label", "Trek.ini", "Help")
@@ -752,16 +751,16 @@ Friend Class Main_Renamed
         LoadedValue2 = CShort(Display.LoadedValue)
 
         Display.ZeroValue = CSng(ReadINI("MassValues", "ZeroMass", "Trek.ini", 500))
-        MiniAppVis = CStr(ReadINI("MiniApp", "Visible", "Trek.ini", "No")) = "Yes"
-        NewVisble = CStr(ReadINI("AppVisible", "AppVis", "Trek.ini", "NO")) <> "YES"
-        OneLine = CStr(ReadINI("Display", "OneLine", "Trek.ini", "Yes")) = "Yes"
+        MiniAppVis = ReadINI("MiniApp", "Visible", "Trek.ini", "No") = "Yes"
+        AppHidden = ReadINI("AppVisible", "AppVis", "Trek.ini", "NO") <> "YES"
+        OneLine = ReadINI("Display", "OneLine", "Trek.ini", "Yes") = "Yes"
         clearWait = CShort(ReadINI("ClearWait", "Time", "Trek.ini", "0"))
         Moxa = ReadINI("Moxa", "Ip", "Trek.ini", "192.168.0.1")
         sleep = CInt(ReadINI("Delay", "Delay", "Trek.ini", 2000))
-        LoadOnWb = CStr(ReadINI("TrekLoad", "LoadOnWeighbridge", "Trek.ini", "N0")) = "Yes"
+        LoadOnWb = ReadINI("TrekLoad", "LoadOnWeighbridge", "Trek.ini", "N0") = "Yes"
 
-        SoftQRIn = CStr(ReadINI("SoftQRIn", "SoftwareQRIn", "Trek.ini", "Yes")) = "Yes"
-        logXTime = CStr(ReadINI("XTimeLog", "Log", "Trek.ini", "Yes")) = "Yes"
+        SoftQRIn = ReadINI("SoftQRIn", "SoftwareQRIn", "Trek.ini", "Yes") = "Yes"
+        logXTime = ReadINI("XTimeLog", "Log", "Trek.ini", "Yes") = "Yes"
     End Sub
 
     Private Sub SetInputColors()
@@ -804,10 +803,10 @@ Friend Class Main_Renamed
 
     End Sub
 
-    Private Sub Ax123()
+    Private Sub ReceiveMesReply()
         System.Windows.Forms.Application.DoEvents()
         Dim msg As String = ""
-        ReadMESmsg(msg, xxxl)
+        ReadMESmsg(msg, MesLabel)
 
 
     End Sub
@@ -913,10 +912,10 @@ Friend Class Main_Renamed
     Private Sub tmrQ_Tick(sender As Object, e As EventArgs) Handles tmrQ.Tick
 
         If OpDone1 = False And HashTotal <> "" Or NoQrFound = True Then
-            x = MSMQ_Peek_Mes(MesInQ)
+            MesReply = MSMQ_Peek_Mes(MesInQ)
         ElseIf OpDone2 = False And OpDone1 = True Then
-            x = ""
-            x = MSMQ_Peek_Mes(MesInQ)
+            MesReply = ""
+            MesReply = MSMQ_Peek_Mes(MesInQ)
         End If
 
     End Sub
@@ -970,10 +969,7 @@ Friend Class Main_Renamed
     End Sub
 
     Private Sub Log()
-        Dim tt As Boolean
-
-        tt = System.IO.File.Exists(fileName)
-        If tt = False Then
+        If Not System.IO.File.Exists(fileName) Then
             Try
                 My.Computer.FileSystem.WriteAllText(fileName, "Date" & vbTab & "Time" & vbTab & "DirIn" & vbTab & "DirOut" & vbTab & "Mass" & vbTab & "In Approach" & vbTab & "Out Approach" & vbTab & "Sensor 1" & vbTab & "Sensor 2" & vbTab & "Boom 1 " & vbTab & "Boom 2" & vbTab & "No QR" & vbTab & "QR Data" & vbTab & "Status" & vbTab & "Reg 1" & vbTab & "Reg 2" & vbTab & "Reg 3" & vbTab & "Q Status" & vbTab & "Moxa 1" & vbTab & "Moxa 2" & vbCrLf, False)
 
@@ -1001,10 +997,8 @@ Friend Class Main_Renamed
     End Sub
 
     Private Sub XtimeLog(ByVal State As String)
-        Dim tt As Boolean
         If logXTime = True Then
-            tt = System.IO.File.Exists(fileName2)
-            If tt = False Then
+            If Not System.IO.File.Exists(fileName2) Then
                 Try
                     My.Computer.FileSystem.WriteAllText(fileName2, "Xtime Log File", False)
                     My.Computer.FileSystem.WriteAllText(fileName2, "Sent To Xtime : " & State & vbTab & CStr(Date.Now) & TruckRegNo2 & vbTab & SemiRegNo2 & vbTab & TrailerRegNo2 & vbTab & vbCrLf, True)
@@ -1098,10 +1092,6 @@ Friend Class Main_Renamed
     End Function
 
     Private Sub txtWeight_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtWeight.KeyPress
-        Dim bCaptcha As Boolean
-
-        bCaptcha = True
-
         AllowAccess()
 
     End Sub

@@ -42,7 +42,7 @@ Public Class QueueTests
                  Assert.True(Pump(Function() Messages(XTimeOut, GetType(String)).Length = 1))
                  Assert.Equal("YES;IN;ABC123;;;Ticket12;y;", Messages(XTimeOut, GetType(String))(0).Body)
                  Assert.Empty(Messages(MesIn, GetType(ABTransaction)))
-                 Assert.Equal("", Field(My.Forms.Main_Renamed, "x"))
+                 Assert.Equal("", Field(My.Forms.Main_Renamed, "MesReply"))
                  Assert.True(My.Forms.frmPLC.OpenBoom2)
                  Assert.True(Pump(Function() Plc.Heard.EndsWith("1P0100")))
                  Assert.Contains("Sent To Xtime : YES", File.ReadAllText(log))
