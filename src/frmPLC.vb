@@ -10,7 +10,7 @@ Public Class frmPLC
     Dim StxFlag As Boolean
     Dim Count5Sec As Int16
     Dim PlcCommand As String
-    Dim Instr As String
+    Dim RecState As String
     '---------------------------------------------
     ' PLC control bits from PLC
     'No QR
@@ -73,13 +73,13 @@ Public Class frmPLC
             Case MSCommLib.OnCommConstants.comEvReceive
 
                 Dim p As String = ComPort.Input
-                ' The tick sets Instr to "S" after each send, so the first character after a send
+                ' The tick sets RecState to "S" after each send, so the first character after a send
                 ' restarts RecStr and later ones append to it.
-                If Instr = "S" Then
+                If RecState = "S" Then
                     ' double ack
                     RecStr = p
                     StxFlag = True
-                    Instr = "E"
+                    RecState = "E"
                 Else
                     ' single ack
                     If p <> "" And StxFlag = True Then
@@ -173,7 +173,7 @@ Public Class frmPLC
 
             ComPort.Output = 1 & "P" & TxmStr
 
-            Instr = "S"
+            RecState = "S"
 
 
         Catch ex As Exception

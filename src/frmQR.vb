@@ -76,13 +76,13 @@ Friend Class frmQR
 
             Case MSCommLib.OnCommConstants.comEvReceive
 
-                Dim STX As String
-                STX = ComPort.Input
+                Dim InChar As String
+                InChar = ComPort.Input
 
 
                 ' A carriage return ends a code and is not part of it. "A","B","C",CR yields
                 ' RemoveNullsEtc("ABC").
-                If STX = vbCr Then
+                If InChar = vbCr Then
 
                     ' QRcode is overwritten on every carriage return, even when nothing was
                     ' buffered.
@@ -92,7 +92,7 @@ Friend Class frmQR
 
                 Else
                     ' There is no length limit. The buffer grows until a carriage return arrives.
-                    RecStr = RecStr & STX
+                    RecStr = RecStr & InChar
                 End If
 
             Case MSCommLib.OnCommConstants.comEvEOF
@@ -201,17 +201,17 @@ Friend Class frmQR
             Case MSCommLib.OnCommConstants.comEvReceive
 
 
-                Dim STX As String
-                STX = QR2ComPort.Input
+                Dim InChar As String
+                InChar = QR2ComPort.Input
 
 
-                If STX = vbCr Then
+                If InChar = vbCr Then
 
                     QRcode2 = RemoveNullsEtc(RecStr2)
                     RecStr2 = ""
 
                 Else
-                    RecStr2 = RecStr2 & STX
+                    RecStr2 = RecStr2 & InChar
                 End If
 
             Case MSCommLib.OnCommConstants.comEvEOF
