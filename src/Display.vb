@@ -186,7 +186,7 @@ Friend Class Display
                 If Negative Then Mass5 = "-Under"
                 If NoScale Then Mass5 = "Error3"
 
-			ElseIf InChar > Chr(13) And StxFlag Then
+			ElseIf InChar > Chr(Cr) And StxFlag Then
 				' Only characters above carriage return arrive here after STX, so CR and LF are
 				' never stored.
 				strBuffer = strBuffer & InChar

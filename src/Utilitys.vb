@@ -81,7 +81,7 @@ Module Utilitys
     ''' </summary>
     Public Function ConStr(ByRef s As Object, ByRef NoOfChars As Short, ByRef LorRorFormat As String) As String
         Dim st As String
-        st = New String(" "c, CType(NoOfChars, Integer))
+        st = New String(" "c, NoOfChars)
         If Not IsNothing(s) Then
             If LorRorFormat = "L" Then
                 st = LSet(CType(s, String), Len(st))
