@@ -25,13 +25,13 @@ Public Module MSMQmodule
 
         On Error GoTo Labela
 
-        Dim oMSMQo As New MSMQQueueInfo
-        oMSMQo.PathName = Qname
-        oMSMQo.Label = Qlabel
+        Dim queueInfo As New MSMQQueueInfo
+        queueInfo.PathName = Qname
+        queueInfo.Label = Qlabel
         ' Journal = 1 keeps a copy of each message removed from this queue in the queue's journal.
-        oMSMQo.Journal = 1
-        oMSMQo.Create() 'creating queue
-        oMSMQo.Refresh()
+        queueInfo.Journal = 1
+        queueInfo.Create() 'creating queue
+        queueInfo.Refresh()
         Return "Create Ok"
 Labela:
         If Err.Number = -1072824315 Then
@@ -46,11 +46,11 @@ Labela:
     ''' queue is deleted!".
     ''' </summary>
     Function DeleteQ(ByRef Qname$) As String
-        Dim oMSMQo As MSMQQueueInfo
+        Dim queueInfo As MSMQQueueInfo
         On Error GoTo Labela
-        oMSMQo = CreateObject("MSMQ.MSMQQueueInfo", "")
-        oMSMQo.PathName = Qname
-        oMSMQo.Delete()
+        queueInfo = CreateObject("MSMQ.MSMQQueueInfo", "")
+        queueInfo.PathName = Qname
+        queueInfo.Delete()
         Return "The queue is deleted!"
 
 Labela:
@@ -109,18 +109,17 @@ Labela:
                 vQueue.MessageReadPropertyFilter = propFilter
 
                 vMessage = vQueue.Peek()
-                Dim x() As System.Reflection.MemberInfo
-                Dim z As Integer = -1
-                Dim t As Type = GetType(RenneTra.QSys.ABTransaction)
+                Dim members() As System.Reflection.MemberInfo
+                Dim lastIndex As Integer = -1
+                Dim transactionType As Type = GetType(RenneTra.QSys.ABTransaction)
                 ' Has room for 39 names; any more would fail the outer Try.
-                Dim zz(38) As Object
-                Dim msms() As System.Messaging.Message
-                Dim xmlorm As System.Messaging.XmlMessageFormatter
-                Dim Zmessage As System.Messaging.Message
-                x = t.GetMembers()
+                Dim memberNames(38) As Object
+                Dim messages() As System.Messaging.Message
+                Dim formatter As System.Messaging.XmlMessageFormatter
+                members = transactionType.GetMembers()
                 ' Skips the MsgElementBelogsTO accessors and the members every object has. The
                 ' other member names are only written to the console.
-                For Each m As System.Reflection.MemberInfo In x
+                For Each m As System.Reflection.MemberInfo In members
                     If m.Name = "get_MsgElementBelogsTO" Or _
                             m.Name = "set_MsgElementBelogsTO" Or _
                             m.Name = "ToString" Or _
@@ -135,28 +134,25 @@ Labela:
                             m.Name = "Void set_MsgElementBelogsTO(System.String)" Or _
                             m.Name = "System.String ToString()" Then
                     Else
-                        z = z + 1
-                        zz(z) = m.Name
-                        Console.WriteLine(zz(z) & z)
+                        lastIndex = lastIndex + 1
+                        memberNames(lastIndex) = m.Name
+                        Console.WriteLine(memberNames(lastIndex) & lastIndex)
                     End If
                 Next
                 vQueue.Formatter = New System.Messaging.XmlMessageFormatter(New Type() {GetType(RenneTra.QSys.ABTransaction)})
-                msms = vQueue.GetAllMessages()
-                xmlorm = New System.Messaging.XmlMessageFormatter(New Type() {GetType(RenneTra.QSys.ABTransaction)})
-                msms = vQueue.GetAllMessages()
-                For i = 0 To msms.Length - 1
-                    msms(i).Formatter = xmlorm
-                    Zmessage = msms(i)
-                    Zmessage.Formatter = xmlorm
+                formatter = New System.Messaging.XmlMessageFormatter(New Type() {GetType(RenneTra.QSys.ABTransaction)})
+                messages = vQueue.GetAllMessages()
+                For i = 0 To messages.Length - 1
+                    messages(i).Formatter = formatter
                     ' Body is read outside the inner Try, so a body that fails to deserialize ends
                     ' the whole loop through the outer Catch.
-                    Dim reportRequest As RenneTra.QSys.ABTransaction = Zmessage.Body
+                    Dim reportRequest As RenneTra.QSys.ABTransaction = messages(i).Body
                     Try
                         TruckRegNo2 = reportRequest.TruckRegNo
                         SemiRegNo2 = reportRequest.SemiRegNo
                         TrailerRegNo2 = reportRequest.TrailerRegNo
                         ' Returns on the first message whose registrations can be read. The label
-                        ' comes from the peeked message, not from msms(i).
+                        ' comes from the peeked message, not from messages(i).
                         Return vMessage.Label
                     Catch ex As Exception
                     End Try
